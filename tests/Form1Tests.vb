@@ -9,6 +9,7 @@ Public Class Form1Tests
 
     Public Sub New()
         form.Show()
+        ' TERMINATE, then EXECUTE: each test starts with a fresh host.
         Form1.AASendCommand(1, "")
         Form1.AASendCommand(0, "")
     End Sub
