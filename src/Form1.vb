@@ -64,7 +64,9 @@ Public Class Form1
         If imageWidth = 0 Then
             Exit Sub
         End If
+        Dim previousBmp As Bitmap = bmp
         bmp = New Bitmap(imageWidth, imageHeight, Imaging.PixelFormat.Format32bppRgb)
+        previousBmp.Dispose()
 
         Dim x, y, v As Integer
         For y = 0 To imageHeight - 1
