@@ -3,10 +3,10 @@ Public Class Form1
     ''' <summary>
     ''' Declare without Ansi or Unicode marshals the strings as ANSI.
     ''' </summary>
-    Public Declare Function AASendCommand Lib "AARemote.dll" (ByVal command As [Integer], ByVal parameters As [String]) As [Integer]
-    Public Declare Function AAReadScriptVariable Lib "AARemote.dll" (ByVal varName As [String]) As [String]
-    Public Declare Function AAGetPixel Lib "AARemote.dll" (ByVal x As [Integer], ByVal y As [Integer]) As [Integer]
-    Public Declare Function AASetPixel Lib "AARemote.dll" (ByVal x As [Integer], ByVal y As [Integer], ByVal v As [Integer]) As [Integer]
+    Public Declare Function AASendCommand Lib "AARemote.dll" (ByVal command As Integer, ByVal parameters As String) As Integer
+    Public Declare Function AAReadScriptVariable Lib "AARemote.dll" (ByVal varName As String) As String
+    Public Declare Function AAGetPixel Lib "AARemote.dll" (ByVal x As Integer, ByVal y As Integer) As Integer
+    Public Declare Function AASetPixel Lib "AARemote.dll" (ByVal x As Integer, ByVal y As Integer, ByVal v As Integer) As Integer
 
     Private Sub ButOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButOpen.Click
         Call AASendCommand(CMD.EXECUTE, "")
