@@ -45,8 +45,7 @@ Public Class Form1
 
     Private Sub butRunScript_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butRunScript.Click
         If canRunScript() = False Then Exit Sub
-        Dim text As String = textScript.Text
-        Call AASendCommand(CMD.SCRIPT_RUN, text)
+        Call AASendCommand(CMD.SCRIPT_RUN, textScript.Text)
     End Sub
 
     Private Sub butVar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles butVar.Click
